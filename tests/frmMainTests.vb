@@ -58,6 +58,22 @@ Public Class frmMainTests
         End Using
     End Sub
 
+    <Fact>
+    Public Sub LinkClickOpensTheSiteInTheBrowser()
+        Dim browserLog As String = IO.Path.GetTempFileName()
+        Environment.SetEnvironmentVariable("BROWSER", IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "browser"))
+        Environment.SetEnvironmentVariable("BROWSER_LOG", browserLog)
+        Using form As New frmMain()
+            form.Show()
+            ' what a click on the link raises
+            GetType(LinkLabel).GetMethod("OnLinkClicked", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).
+                Invoke(form.linkSite, {New LinkLabelLinkClickedEventArgs(form.linkSite.Links(0))})
+            Assert.True(form.linkSite.LinkVisited)
+            WaitFor(Function() New IO.FileInfo(browserLog).Length > 0)
+            Assert.Equal({"https://brarovex-software.net/"}, IO.File.ReadAllLines(browserLog))
+        End Using
+    End Sub
+
     Private Shared Function LockKeys(form As frmMain) As Tuple(Of CheckBox, Keys, Byte, String)()
         Return {Tuple.Create(form.chkNumLock, Keys.NumLock, CByte(&H90), "NumLock"),
                 Tuple.Create(form.chkCapsLock, Keys.CapsLock, CByte(&H14), "CapsLock"),
