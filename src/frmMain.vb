@@ -102,10 +102,9 @@ Public Class frmMain
     End Sub
 
     Private Sub setKeyboardStatus(chkbox As CheckBox, bOnOffFlag As Boolean)
-        Dim strChkName As String = chkbox.Name
         ' The Case values are control names rather than constants; an unmatched name sends no
         ' keystroke but still updates the image.
-        Select Case strChkName
+        Select Case chkbox.Name
             Case chkNumLock.Name
                 ' Sending only on a mismatch stops a timer-driven Checked change from toggling the
                 ' key back.
